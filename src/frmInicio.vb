@@ -288,18 +288,18 @@ Public Class frmInicio
         ' C:\proj\bin\Debug has \BIN at index 7, so Substring(0, 8) gives C:\proj\.
         If Flag_software_etapa_depuracion Then
 
-            Dim Posicion_bin As Short = CShort(Directory_exe.ToUpper.IndexOf("\BIN"))
+            Dim Posicion_bin As Short = CShort(Directory_exe.ToUpper.IndexOf(IO.Path.DirectorySeparatorChar & "BIN"))
             If Posicion_bin <> 0 Then
                 Directory_exe = Directory_exe.Substring(0, Posicion_bin + 1)
             End If
 
-        ElseIf Directory_exe.Substring(Directory_exe.Length - 1, 1) <> "\" Then
+        ElseIf Directory_exe.Substring(Directory_exe.Length - 1, 1) <> IO.Path.DirectorySeparatorChar Then
 
-            Directory_exe += "\"
+            Directory_exe += IO.Path.DirectorySeparatorChar
 
         End If
 
-        Directory_codigo = Directory_exe + "Codigo\"
+        Directory_codigo = Directory_exe + "Codigo" + IO.Path.DirectorySeparatorChar
 
         Try
 
@@ -900,8 +900,13 @@ Public Class frmInicio
             Codigo_QR_descargado_base64 = ""
             Documento_PDF_upload_base64 = ""
 
-            Me.btnGenerar_PDF_word.Enabled = False
-            Me.txtArchivo_PDF_word.Text = IO.Path.GetFileName(Path_archivo_destino_PDF)
+            If Flag_anexa_QR_documento_word Then
+                Me.btnGenerar_PDF_word.Enabled = False
+                Me.txtArchivo_PDF_word.Text = IO.Path.GetFileName(Path_archivo_destino_PDF)
+            Else
+                Me.btnGenerar_PDF_excel.Enabled = False
+                Me.txtArchivo_PDF_excel.Text = IO.Path.GetFileName(Path_archivo_destino_PDF)
+            End If
 
             MsgBox("Documento PDF subido correctamente", MsgBoxStyle.Information, "Updad PDF")
 

@@ -1,0 +1,83 @@
+Imports OfficeOpenXml
+
+''' <summary>
+''' Puts the QR as a picture on the first worksheet of a working copy of an Excel workbook, with
+''' EPPlus. LibreOffice, which makes the PDF here, does not show a page-header picture of an
+''' .xlsx, so the header and footer positions place it on the sheet, above or below the used range.
+''' </summary>
+Public Class clsExcel_imagen
+    Inherits clsImagen_insercion
+
+    Public Property Path_archivo_origen_excel_insercion As String = ""
+    Public Property Path_temporal_archivo_procesado_excel As String = ""
+
+    Public Function Anexa_imagen_archivo_excel() As Boolean
+        Dim Path_copia = Crea_copia_trabajo(Path_archivo_origen_excel_insercion, ".xlsx")
+
+        Using Paquete As New ExcelPackage(New IO.FileInfo(Path_copia))
+            Dim Hoja = Paquete.Workbook.Worksheets(1)
+            ' Added from the file, so it stays a PNG.
+            Dim Imagen = Hoja.Drawings.AddPicture("QR", New IO.FileInfo(Path_archivo_QR_insercion))
+            Dim Ancho = Pixeles(Config_imagen_ancho_insercion), Alto = Pixeles(Config_imagen_alto_insercion)
+
+            Select Case Indice_posicion_imagen_insercion
+                Case Tipo_posicion_imagen.Posicion_libre
+                    Imagen.SetPosition(Pixeles(Config_imagen_top_insercion), Pixeles(Config_imagen_left_insercion))
+
+                Case Tipo_posicion_imagen.Bookmark_QR
+                    Dim Nombre As ExcelNamedRange = Nothing
+                    If Paquete.Workbook.Names.ContainsKey("bookmarkQR") Then
+                        Nombre = Paquete.Workbook.Names("bookmarkQR")
+                    ElseIf Hoja.Names.ContainsKey("bookmarkQR") Then
+                        Nombre = Hoja.Names("bookmarkQR")
+                    End If
+                    If Nombre Is Nothing Then Throw New Exception("El libro no tiene la celda con nombre bookmarkQR")
+                    Imagen.SetPosition(Nombre.Start.Row - 1, 0, Nombre.Start.Column - 1, 0)
+
+                Case Else
+                    Dim Ultima_fila = 0, Ultima_columna = 1
+                    If Hoja.Dimension IsNot Nothing Then
+                        Ultima_fila = Hoja.Dimension.End.Row
+                        Ultima_columna = Hoja.Dimension.End.Column
+                    End If
+
+                    Dim Ancho_usado = 0
+                    For Columna = 1 To Ultima_columna
+                        ' The same width in pixels that EPPlus reckons when it places a drawing.
+                        Ancho_usado += CInt(Decimal.Truncate(((256 * CDec(Hoja.Column(Columna).Width) + Decimal.Truncate(128 / Paquete.Workbook.MaxFontWidth)) / 256) * Paquete.Workbook.MaxFontWidth))
+                    Next
+
+                    Dim Izquierda As Integer
+                    Select Case Indice_posicion_imagen_insercion
+                        Case Tipo_posicion_imagen.Encabezado_izquierdo, Tipo_posicion_imagen.Pie_pagina_izquierdo : Izquierda = 0
+                        Case Tipo_posicion_imagen.Encabezado_centrado, Tipo_posicion_imagen.Pie_pagina_centrado : Izquierda = (Ancho_usado - Ancho) \ 2
+                        Case Else : Izquierda = Ancho_usado - Ancho
+                    End Select
+
+                    ' Encabezado: the top edge at the top of the sheet; Pie_pagina: just below the
+                    ' last used row.
+                    Dim Arriba = 0
+                    If Indice_posicion_imagen_insercion >= Tipo_posicion_imagen.Pie_pagina_izquierdo Then
+                        For Fila = 1 To Ultima_fila
+                            Arriba += CInt(Hoja.Row(Fila).Height / 0.75)
+                        Next
+                    End If
+                    Imagen.SetPosition(Arriba, Math.Max(0, Izquierda))
+            End Select
+
+            Imagen.SetSize(Ancho, Alto)
+            Paquete.Save()
+        End Using
+
+        Path_temporal_archivo_procesado_excel = Path_copia
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Points to pixels at 96 dpi, the unit of EPPlus.
+    ''' </summary>
+    Private Shared Function Pixeles(Puntos As Integer) As Integer
+        Return CInt(Puntos * 96 / 72)
+    End Function
+
+End Class
