@@ -103,8 +103,6 @@ Public Module Ayudante
     ''' </summary>
     Public Sub Clic(Elemento As Object)
         Elemento.PerformClick()
-        ' The dialogs it opened are closed; the same dialog form may come back on the next click.
-        Atendidos.Clear()
         Esperar(Function() True)
     End Sub
 
@@ -131,8 +129,11 @@ Public Module Ayudante
                 Mensajes.Add(Ventana.Text & ": " & CStr(Campo(Ventana, "msgbox_text")))
                 Ventana.Close()
             ElseIf Ventana.Modal AndAlso Respuestas.Count > 0 Then
-                ' Posted, so that a MsgBox the answer opens is met by a later tick.
+                ' Posted, so that a MsgBox the answer opens is met by a later tick. A dialog shows
+                ' the same form again on its next use.
                 Atendidos.Add(Ventana)
+                RemoveHandler Ventana.VisibleChanged, AddressOf Ventana_oculta
+                AddHandler Ventana.VisibleChanged, AddressOf Ventana_oculta
                 Dim Accion = Respuestas.Dequeue()
                 Ventana.BeginInvoke(New Action(Sub()
                                                    Try
@@ -152,6 +153,10 @@ Public Module Ayudante
                 End If
             End If
         Next
+    End Sub
+
+    Private Sub Ventana_oculta(sender As Object, e As EventArgs)
+        If Not CType(sender, Form).Visible Then Atendidos.Remove(CType(sender, Form))
     End Sub
 
     Public Function Carpeta_temporal() As String
