@@ -95,6 +95,19 @@ Public Module Ayudante
         GetType(Form).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Ventana, {Mensaje, Tecla})
     End Sub
 
+    Public Sub Pulsar_enlace(Enlace As LinkLabel)
+        Dim Metodo = GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Metodo.Invoke(Enlace, {New LinkLabelLinkClickedEventArgs(Enlace.Links(0))})
+        Esperar(Function() True)
+    End Sub
+
+    Public Function Abrir_inicio() As Convertir_a_PDF.frmInicio
+        Dim Ventana As New Convertir_a_PDF.frmInicio
+        Ventana.Show()
+        Application.DoEvents()
+        Return Ventana
+    End Function
+
     ''' <summary>
     ''' Pumps the message loop until Condicion holds.
     ''' </summary>
@@ -166,6 +179,20 @@ Public Module Ayudante
     End Function
 
     ''' <summary>
+    ''' A black 40x40 PNG in place of a downloaded QR.
+    ''' </summary>
+    Public Function Imagen_QR(Carpeta As String) As String
+        Dim Path = IO.Path.Combine(Carpeta, "qr.png")
+        Using Imagen As New Drawing.Bitmap(40, 40)
+            Using Grafico = Drawing.Graphics.FromImage(Imagen)
+                Grafico.Clear(Drawing.Color.Black)
+            End Using
+            Imagen.Save(Path, Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Return Path
+    End Function
+
+    ''' <summary>
     ''' A two-page Letter document, with a bookmark bookmarkQR on the second page when asked.
     ''' </summary>
     Public Function Documento_word(Carpeta As String, Flag_marcador As Boolean) As String
@@ -215,8 +242,9 @@ Public Module Ayudante
 End Module
 
 ''' <summary>
-''' The stand-in certification server (stubs/wcfSubida), started for one test on the address of
-''' the program's App.config.
+''' The stand-in certification server (stubs/wcfSubida) on the address of the program's
+''' App.config, one for all the tests of a class: a server started anew on the same port leaves
+''' the client's pooled connection to the old one hanging.
 ''' </summary>
 Public Class Suplente
     Implements IDisposable
@@ -224,16 +252,16 @@ Public Class Suplente
     Public ReadOnly Carpeta As String = Carpeta_temporal()
     Private ReadOnly Proceso As Process
 
-    Public Sub New(Saldo As Integer)
+    Public Sub New()
         Dim Exe = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wcfSubida.exe")
-        Dim Argumentos = String.Format("""{0}"" Usuario=usuario Password=secreto ""Empresa=Laboratorio de prueba"" Status=Activo Saldo={1} Vigencia=31/12/2027 ""Carpeta={2}"" Direccion=http://127.0.0.1:8733/wcf/wcfSubida.svc", Exe, Saldo, Carpeta)
+        Dim Argumentos = String.Format("""{0}"" Usuario=usuario Password=secreto ""Empresa=Laboratorio de prueba"" Status=Activo Saldo=100 Vigencia=31/12/2027 ""Carpeta={1}"" Direccion=http://127.0.0.1:8733/wcf/wcfSubida.svc", Exe, Carpeta)
         Proceso = Process.Start(New ProcessStartInfo("mono", Argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         ' It prints its first line once it listens.
-        Proceso.StandardOutput.ReadLine()
+        If Proceso.StandardOutput.ReadLine() Is Nothing Then Throw New InvalidOperationException("El suplente no arrancó")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Proceso.Kill()
+        If Not Proceso.HasExited Then Proceso.Kill()
         Proceso.WaitForExit()
     End Sub
 

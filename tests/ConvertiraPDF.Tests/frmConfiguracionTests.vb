@@ -2,13 +2,6 @@ Imports Convertir_a_PDF
 
 Public Class frmConfiguracionTests
 
-    Private Function Abrir_inicio() As frmInicio
-        Dim Ventana As New frmInicio
-        Ventana.Show()
-        Application.DoEvents()
-        Return Ventana
-    End Function
-
     ''' <summary>
     ''' The dialog on its own, once its start timer has let the option handlers act.
     ''' </summary>
@@ -18,12 +11,6 @@ Public Class frmConfiguracionTests
         Esperar(Function() Not CBool(Campo(Ventana, "Flag_arranque")))
         Return Ventana
     End Function
-
-    Private Sub Pulsar_enlace(Enlace As LinkLabel)
-        Dim Metodo = GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Metodo.Invoke(Enlace, {New LinkLabelLinkClickedEventArgs(Enlace.Links(0))})
-        Esperar(Function() True)
-    End Sub
 
     <Fact>
     Public Sub Abrir_desde_el_menu_muestra_lo_guardado_y_F4_guarda_y_recarga()

@@ -2,20 +2,13 @@ Imports Convertir_a_PDF
 
 Public Class frmInicioTests
 
-    Private Function Abrir() As frmInicio
-        Dim Ventana As New frmInicio
-        Ventana.Show()
-        Application.DoEvents()
-        Return Ventana
-    End Function
-
     <Fact>
     Public Sub Inicio_borra_los_png_de_Codigo_y_lee_la_carpeta_origen()
         Iniciar()
         Dim Origen = Carpeta_temporal()
         Poner("Directorio", "Origen Word", Origen)
         IO.File.WriteAllBytes(IO.Path.Combine("Codigo", "anterior.png"), {0})
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Assert.Empty(IO.Directory.GetFiles("Codigo", "*.png"))
             Dim Carpeta_inicial = ""
             Responder(Sub(f)
@@ -32,7 +25,7 @@ Public Class frmInicioTests
         Iniciar()
         Dim Carpeta = Carpeta_temporal()
         Dim Documento = Documento_word(Carpeta, True), Libro = Libro_excel(Carpeta, True)
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Elegir_archivo(Ventana.Dialogo_open, Documento)
             Clic(Ventana.btnSeleccionar_archivo_word)
             Assert.Equal("informe.docx", Ventana.txtArchivo_word.Text)
@@ -59,7 +52,7 @@ Public Class frmInicioTests
     <Fact>
     Public Sub Limpiar_vacia_la_pantalla_y_Salir_cierra_con_boton_y_F8()
         Iniciar()
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Ventana.txtSolicitud_nombre.Text = "Cliente"
             Ventana.txtSolicitud_folio.Text = "F-1"
             Ventana.txtArchivo_word.Text = "informe.docx"
@@ -71,7 +64,7 @@ Public Class frmInicioTests
             Clic(Ventana.btnSalir)
             Esperar(Function() Ventana.IsDisposed, 5)
         End Using
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Pulsar(Ventana, Keys.F8)
             Esperar(Function() Ventana.IsDisposed, 5)
         End Using
@@ -81,7 +74,7 @@ Public Class frmInicioTests
     Public Sub Menu_directorios_guarda_origen_y_destino()
         Iniciar()
         Dim Origen = Carpeta_temporal(), Destino = Carpeta_temporal()
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Elegir_carpeta(Ventana.Dialogo_directorio, Origen)
             Clic(Ventana.mnuArchivo_directorio_word)
             Elegir_carpeta(Ventana.Dialogo_directorio, Destino)
@@ -95,7 +88,7 @@ Public Class frmInicioTests
     <Fact>
     Public Sub Ejecutar_como_administrador_avisa_que_ya_lo_es()
         Iniciar()
-        Using Ventana = Abrir()
+        Using Ventana = Abrir_inicio()
             Clic(Ventana.mnuArchivo_ejecutar_permiso_administrador)
             Assert.Equal({"Administrador: Ya cuenta con permisos de administrador de Windows"}, Mensajes)
             Assert.False(Ventana.IsDisposed)

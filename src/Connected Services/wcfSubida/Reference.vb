@@ -30,12 +30,29 @@ Namespace wcfSubida
             MyBase.New(binding, remoteAddress)
         End Sub
 
+        Private Delegate Function Operacion(ByRef XML_respuesta As String) As Boolean
+
+        ''' <summary>
+        ''' Mono's HTTP client resumes its work on the caller's SynchronizationContext. Called from
+        ''' the form's thread, which blocks until the answer, the call would then wait out its
+        ''' timeout now and then; so it runs without that context.
+        ''' </summary>
+        Private Shared Function Sin_contexto(Llamada As Operacion, ByRef XML_respuesta As String) As Boolean
+            Dim Contexto = System.Threading.SynchronizationContext.Current
+            System.Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+            Try
+                Return Llamada(XML_respuesta)
+            Finally
+                System.Threading.SynchronizationContext.SetSynchronizationContext(Contexto)
+            End Try
+        End Function
+
         Public Function Descarga_QR_certificacion(ByVal Usuario As String, ByVal Password As String, ByVal XML_solicitud As String, ByRef XML_respuesta As String) As Boolean Implements wcfSubida.IwcfSubida.Descarga_QR_certificacion
-            Return MyBase.Channel.Descarga_QR_certificacion(Usuario, Password, XML_solicitud, XML_respuesta)
+            Return Sin_contexto(Function(ByRef Respuesta As String) Me.Channel.Descarga_QR_certificacion(Usuario, Password, XML_solicitud, Respuesta), XML_respuesta)
         End Function
 
         Public Function Recibe_documento_QR_certificado(ByVal Usuario As String, ByVal Password As String, ByVal XML_solicitud As String, ByRef XML_respuesta As String) As Boolean Implements wcfSubida.IwcfSubida.Recibe_documento_QR_certificado
-            Return MyBase.Channel.Recibe_documento_QR_certificado(Usuario, Password, XML_solicitud, XML_respuesta)
+            Return Sin_contexto(Function(ByRef Respuesta As String) Me.Channel.Recibe_documento_QR_certificado(Usuario, Password, XML_solicitud, Respuesta), XML_respuesta)
         End Function
 
     End Class

@@ -1,0 +1,94 @@
+Imports Convertir_a_PDF
+Imports OfficeOpenXml
+
+Public Class ExcelTests
+
+    Private Const EMU_por_pixel As Integer = 9525
+
+    ''' <summary>
+    ''' Inserts a 50x60 pt QR at Posicion into a working copy of Origen, makes its PDF beside it and
+    ''' returns where the picture starts: row, row offset, column, column offset in pixels.
+    ''' </summary>
+    Private Function Procesar(Origen As String, Posicion As Tipo_posicion_imagen) As Integer()
+        Using Excel As New clsExcel_imagen
+            Excel.Path_archivo_QR_insercion = Imagen_QR(Carpeta_temporal())
+            Excel.Path_archivo_origen_excel_insercion = Origen
+            Excel.Config_imagen_ancho_insercion = 50
+            Excel.Config_imagen_alto_insercion = 60
+            Excel.Config_imagen_left_insercion = 200
+            Excel.Config_imagen_top_insercion = 300
+            Excel.Indice_posicion_imagen_insercion = Posicion
+            Assert.True(Excel.Anexa_imagen_archivo_excel())
+            Dim Procesado = Excel.Path_temporal_archivo_procesado_excel
+            Assert.Equal(".xlsx", IO.Path.GetExtension(Procesado))
+            Using Pdf As New clsExcel_pdf
+                Assert.True(Pdf.ConvertirExcelAPdf(Procesado, IO.Path.ChangeExtension(Procesado, ".pdf")))
+            End Using
+            Verificar_PDF_con_imagen(IO.Path.ChangeExtension(Procesado, ".pdf"))
+            Using Paquete As New ExcelPackage(New IO.FileInfo(Procesado))
+                Dim Desde = Paquete.Workbook.Worksheets(1).Drawings.Single().From
+                Return {Desde.Row, Desde.RowOff \ EMU_por_pixel, Desde.Column, Desde.ColumnOff \ EMU_por_pixel}
+            End Using
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Ver_muestra_Excel_desde_la_configuracion_hace_el_PDF_con_el_QR()
+        Iniciar()
+        Dim Libro = Libro_excel(Carpeta_temporal(), True)
+        Dim Path_PDF = ""
+        Using Ventana = Abrir_inicio()
+            Responder(Sub(f)
+                          Dim c = CType(f, frmConfiguracion)
+                          Elegir_archivo(c.Dialogo_open, Libro)
+                          Pulsar_enlace(c.lnkMuestra_seleccionar)
+                          c.optPosicion_marcador_QR.Checked = True
+                          c.btnMuestra_excel.PerformClick()
+                          Esperar(Function() Not c.Reloj_abrir_pdf.Enabled)
+                          Path_PDF = CStr(Campo(c, "Archivo_PDF_destino_validacion"))
+                          c.btnCancelar.PerformClick()
+                      End Sub)
+            Clic(Ventana.mnuConfiguracion_abrir)
+        End Using
+        Verificar_PDF_con_imagen(Path_PDF)
+        Using Paquete As New ExcelPackage(New IO.FileInfo(IO.Path.ChangeExtension(Path_PDF, ".xlsx")))
+            Dim Desde = Paquete.Workbook.Worksheets(1).Drawings.Single().From
+            Assert.Equal({2, 1}, {Desde.Row, Desde.Column})
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The sample sheet has default sizes: columns of 64 px, rows of 20 px; its used range is A1:C5.
+    ''' The picture is 67 x 80 px.
+    ''' </summary>
+    <Fact>
+    Public Sub Cada_posicion_coloca_el_QR_en_la_hoja()
+        Dim Origen = Libro_excel(Carpeta_temporal(), True)
+        ' 200 pt = 267 px from the left: column E (64 * 4 = 256) plus 11; 300 pt = 400 px: row 21.
+        Assert.Equal({20, 0, 4, 11}, Procesar(Origen, Tipo_posicion_imagen.Posicion_libre))
+        Assert.Equal({2, 0, 1, 0}, Procesar(Origen, Tipo_posicion_imagen.Bookmark_QR))
+        ' Across the 192 px of A:C: left 0, centred (192 - 67) / 2 = 62, right 192 - 67 = 125.
+        Assert.Equal({0, 0, 0, 0}, Procesar(Origen, Tipo_posicion_imagen.Encabezado_izquierdo))
+        Assert.Equal({0, 0, 0, 62}, Procesar(Origen, Tipo_posicion_imagen.Encabezado_centrado))
+        Assert.Equal({0, 0, 1, 61}, Procesar(Origen, Tipo_posicion_imagen.Encabezado_derecho))
+        Assert.Equal({5, 0, 0, 0}, Procesar(Origen, Tipo_posicion_imagen.Pie_pagina_izquierdo))
+        Assert.Equal({5, 0, 0, 62}, Procesar(Origen, Tipo_posicion_imagen.Pie_pagina_centrado))
+        Assert.Equal({5, 0, 1, 61}, Procesar(Origen, Tipo_posicion_imagen.Pie_pagina_derecho))
+    End Sub
+
+    <Fact>
+    Public Sub Sin_nombre_bookmarkQR_avisa()
+        Dim Falla = Assert.ThrowsAny(Of Exception)(Sub() Procesar(Libro_excel(Carpeta_temporal(), False), Tipo_posicion_imagen.Bookmark_QR))
+        Assert.Contains("bookmarkQR", Falla.Message)
+    End Sub
+
+    <Fact>
+    Public Sub Un_xls_se_convierte_y_el_origen_no_cambia()
+        Dim Carpeta = Carpeta_temporal()
+        Dim Libro = Convertir_con_LibreOffice(Libro_excel(Carpeta, True), "xls", Carpeta)
+        Dim Antes = IO.File.ReadAllBytes(Libro)
+        Assert.Equal({2, 0, 1, 0}, Procesar(Libro, Tipo_posicion_imagen.Bookmark_QR))
+        Assert.Equal(Antes, IO.File.ReadAllBytes(Libro))
+    End Sub
+
+End Class
