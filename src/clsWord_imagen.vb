@@ -64,7 +64,7 @@ Public Class clsWord_imagen
     ''' <summary>
     ''' The QR goes into the header or footer of each section, made where the section has none of
     ''' its own and none to inherit: inline in an aligned paragraph, or floating aligned to the
-    ''' margin.
+    ''' margin, from the top of that paragraph down in a header and up from it in a footer.
     ''' </summary>
     Private Sub Anexa_imagen_encabezado_pie(Principal As MainDocumentPart)
         Dim Flag_encabezado = Indice_posicion_imagen_insercion <= Tipo_posicion_imagen.Encabezado_derecho
@@ -111,7 +111,7 @@ Public Class clsWord_imagen
             If Flag_emplear_imagen_flotante_insercion Then
                 Grafico = Crea_anchor(Agrega_imagen(Parte),
                     New DW.HorizontalPosition(New DW.HorizontalAlignment(Alineacion)) With {.RelativeFrom = DW.HorizontalRelativePositionValues.Margin},
-                    New DW.VerticalPosition(New DW.PositionOffset("0")) With {.RelativeFrom = DW.VerticalRelativePositionValues.Paragraph})
+                    New DW.VerticalPosition(New DW.PositionOffset(If(Flag_encabezado, "0", CStr(-Alto)))) With {.RelativeFrom = DW.VerticalRelativePositionValues.Paragraph})
             Else
                 Grafico = Crea_inline(Agrega_imagen(Parte))
             End If

@@ -81,7 +81,7 @@ Public Class Servicio_certificacion
         End If
         If Falla IsNot Nothing Then Return Respuesta_error(Falla, XML_respuesta)
 
-        Dim Carpeta = Ajuste("Carpeta")
+        Dim Carpeta = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Ajuste("Carpeta"))
         IO.Directory.CreateDirectory(Carpeta)
         IO.File.WriteAllBytes(IO.Path.Combine(Carpeta, Referencia & ".pdf"), Documento)
         Solicitudes(Referencia) = True
