@@ -179,6 +179,31 @@ Public Module Ayudante
     End Function
 
     ''' <summary>
+    ''' From frmInicio's menu: Configuración, Seleccionar archivo, a position, then Ver Muestra Word
+    ''' or Excel by the file's extension with Visualizar como PDF on. Returns the PDF made.
+    ''' </summary>
+    Public Function Ver_muestra(Path As String, Posicion As Func(Of Convertir_a_PDF.frmConfiguracion, RadioButton)) As String
+        Iniciar()
+        Dim Path_PDF = ""
+        Using Ventana = Abrir_inicio()
+            Responder(Sub(f)
+                          Dim c = CType(f, Convertir_a_PDF.frmConfiguracion)
+                          Elegir_archivo(c.Dialogo_open, Path)
+                          Pulsar_enlace(c.lnkMuestra_seleccionar)
+                          Posicion(c).Checked = True
+                          Assert.True(c.chkVisualizar_como_PDF.Checked)
+                          If Path.EndsWith(".docx") Then c.btnMuestra_word.PerformClick() Else c.btnMuestra_excel.PerformClick()
+                          ' The PDF is handed to the system's viewer on the next tick.
+                          Esperar(Function() Not c.Reloj_abrir_pdf.Enabled)
+                          Path_PDF = CStr(Campo(c, "Archivo_PDF_destino_validacion"))
+                          c.btnCancelar.PerformClick()
+                      End Sub)
+            Clic(Ventana.mnuConfiguracion_abrir)
+        End Using
+        Return Path_PDF
+    End Function
+
+    ''' <summary>
     ''' A black 40x40 PNG in place of a downloaded QR.
     ''' </summary>
     Public Function Imagen_QR(Carpeta As String) As String

@@ -34,22 +34,7 @@ Public Class ExcelTests
 
     <Fact>
     Public Sub Ver_muestra_Excel_desde_la_configuracion_hace_el_PDF_con_el_QR()
-        Iniciar()
-        Dim Libro = Libro_excel(Carpeta_temporal(), True)
-        Dim Path_PDF = ""
-        Using Ventana = Abrir_inicio()
-            Responder(Sub(f)
-                          Dim c = CType(f, frmConfiguracion)
-                          Elegir_archivo(c.Dialogo_open, Libro)
-                          Pulsar_enlace(c.lnkMuestra_seleccionar)
-                          c.optPosicion_marcador_QR.Checked = True
-                          c.btnMuestra_excel.PerformClick()
-                          Esperar(Function() Not c.Reloj_abrir_pdf.Enabled)
-                          Path_PDF = CStr(Campo(c, "Archivo_PDF_destino_validacion"))
-                          c.btnCancelar.PerformClick()
-                      End Sub)
-            Clic(Ventana.mnuConfiguracion_abrir)
-        End Using
+        Dim Path_PDF = Ver_muestra(Libro_excel(Carpeta_temporal(), True), Function(c) c.optPosicion_marcador_QR)
         Verificar_PDF_con_imagen(Path_PDF)
         Using Paquete As New ExcelPackage(New IO.FileInfo(IO.Path.ChangeExtension(Path_PDF, ".xlsx")))
             Dim Desde = Paquete.Workbook.Worksheets(1).Drawings.Single().From

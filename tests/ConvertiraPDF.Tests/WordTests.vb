@@ -31,23 +31,7 @@ Public Class WordTests
 
     <Fact>
     Public Sub Ver_muestra_Word_desde_la_configuracion_hace_el_PDF_con_el_QR()
-        Iniciar()
-        Dim Documento = Documento_word(Carpeta_temporal(), True)
-        Dim Path_PDF = ""
-        Using Ventana = Abrir_inicio()
-            Responder(Sub(f)
-                          Dim c = CType(f, frmConfiguracion)
-                          Elegir_archivo(c.Dialogo_open, Documento)
-                          Pulsar_enlace(c.lnkMuestra_seleccionar)
-                          c.optPosicion_encabezado_centrado.Checked = True
-                          c.btnMuestra_word.PerformClick()
-                          ' The PDF is handed to the system's viewer on the next tick.
-                          Esperar(Function() Not c.Reloj_abrir_pdf.Enabled)
-                          Path_PDF = CStr(Campo(c, "Archivo_PDF_destino_validacion"))
-                          c.btnCancelar.PerformClick()
-                      End Sub)
-            Clic(Ventana.mnuConfiguracion_abrir)
-        End Using
+        Dim Path_PDF = Ver_muestra(Documento_word(Carpeta_temporal(), True), Function(c) c.optPosicion_encabezado_centrado)
         Verificar_PDF_con_imagen(Path_PDF)
         Using Procesado = WordprocessingDocument.Open(IO.Path.ChangeExtension(Path_PDF, ".docx"), False)
             Assert.Single(Procesado.MainDocumentPart.HeaderParts.Single().Header.Descendants(Of DW.Inline))
