@@ -1,4 +1,3 @@
-Imports Convertir_a_PDF
 Imports DocumentFormat.OpenXml.Packaging
 Imports DW = DocumentFormat.OpenXml.Drawing.Wordprocessing
 

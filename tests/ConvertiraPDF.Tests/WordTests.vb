@@ -1,4 +1,3 @@
-Imports Convertir_a_PDF
 Imports DocumentFormat.OpenXml.Packaging
 Imports W = DocumentFormat.OpenXml.Wordprocessing
 Imports DW = DocumentFormat.OpenXml.Drawing.Wordprocessing

@@ -1,4 +1,3 @@
-Imports Convertir_a_PDF
 
 Public Class frmInicioTests
 
