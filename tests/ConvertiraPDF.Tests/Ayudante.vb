@@ -204,6 +204,18 @@ Public Module Ayudante
     End Function
 
     ''' <summary>
+    ''' What the branch tests insert: the QR below, 50 x 60 pt, at 200 pt left and 300 pt top.
+    ''' </summary>
+    Public Sub Configurar(Imagen As Convertir_a_PDF.clsImagen_insercion, Posicion As Convertir_a_PDF.Tipo_posicion_imagen)
+        Imagen.Path_archivo_QR_insercion = Imagen_QR(Carpeta_temporal())
+        Imagen.Config_imagen_ancho_insercion = 50
+        Imagen.Config_imagen_alto_insercion = 60
+        Imagen.Config_imagen_left_insercion = 200
+        Imagen.Config_imagen_top_insercion = 300
+        Imagen.Indice_posicion_imagen_insercion = Posicion
+    End Sub
+
+    ''' <summary>
     ''' A black 40x40 PNG in place of a downloaded QR.
     ''' </summary>
     Public Function Imagen_QR(Carpeta As String) As String

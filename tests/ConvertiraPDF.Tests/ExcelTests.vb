@@ -10,13 +10,8 @@ Public Class ExcelTests
     ''' </summary>
     Private Function Procesar(Origen As String, Posicion As Tipo_posicion_imagen) As Integer()
         Using Excel As New clsExcel_imagen
-            Excel.Path_archivo_QR_insercion = Imagen_QR(Carpeta_temporal())
             Excel.Path_archivo_origen_excel_insercion = Origen
-            Excel.Config_imagen_ancho_insercion = 50
-            Excel.Config_imagen_alto_insercion = 60
-            Excel.Config_imagen_left_insercion = 200
-            Excel.Config_imagen_top_insercion = 300
-            Excel.Indice_posicion_imagen_insercion = Posicion
+            Configurar(Excel, Posicion)
             Assert.True(Excel.Anexa_imagen_archivo_excel())
             Dim Procesado = Excel.Path_temporal_archivo_procesado_excel
             Assert.Equal(".xlsx", IO.Path.GetExtension(Procesado))

@@ -9,13 +9,8 @@ Public Class WordTests
     ''' </summary>
     Private Function Procesar(Origen As String, Posicion As Tipo_posicion_imagen, Optional Flotante As Boolean = False) As String
         Using Word As New clsWord_imagen
-            Word.Path_archivo_QR_insercion = Imagen_QR(Carpeta_temporal())
             Word.Path_archivo_origen_word_insercion = Origen
-            Word.Config_imagen_ancho_insercion = 50
-            Word.Config_imagen_alto_insercion = 60
-            Word.Config_imagen_left_insercion = 200
-            Word.Config_imagen_top_insercion = 300
-            Word.Indice_posicion_imagen_insercion = Posicion
+            Configurar(Word, Posicion)
             Word.Flag_emplear_imagen_flotante_insercion = Flotante
             Assert.True(Word.Anexa_imagen_archivo_word())
             Dim Procesado = Word.Path_temporal_archivo_procesado_word
