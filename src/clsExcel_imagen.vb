@@ -3,7 +3,8 @@ Imports OfficeOpenXml
 ''' <summary>
 ''' Puts the QR as a picture on the first worksheet of a working copy of an Excel workbook, with
 ''' EPPlus. LibreOffice, which makes the PDF here, does not show a page-header picture of an
-''' .xlsx, so the header and footer positions place it on the sheet, above or below the used range.
+''' .xlsx, so the header and footer positions place it on the sheet, in a new first row or below
+''' the used range.
 ''' </summary>
 Public Class clsExcel_imagen
     Inherits clsImagen_insercion
@@ -16,6 +17,12 @@ Public Class clsExcel_imagen
 
         Using Paquete As New ExcelPackage(New IO.FileInfo(Path_copia))
             Dim Hoja = Paquete.Workbook.Worksheets(1)
+            ' EPPlus counts rows without a height of their own at 15 pt unless the sheet's default
+            ' height is given to it, while LibreOffice and Excel draw them at that default.
+            Dim Formato = Hoja.WorksheetXml.GetElementsByTagName("sheetFormatPr").OfType(Of Xml.XmlElement).FirstOrDefault()
+            If Formato IsNot Nothing AndAlso Formato.HasAttribute("defaultRowHeight") Then
+                Hoja.DefaultRowHeight = Double.Parse(Formato.GetAttribute("defaultRowHeight"), Globalization.CultureInfo.InvariantCulture)
+            End If
             ' Added from the file, so it stays a PNG.
             Dim Imagen = Hoja.Drawings.AddPicture("QR", New IO.FileInfo(Path_archivo_QR_insercion))
             Dim Ancho = Pixeles(Config_imagen_ancho_insercion), Alto = Pixeles(Config_imagen_alto_insercion)
@@ -54,10 +61,13 @@ Public Class clsExcel_imagen
                         Case Else : Izquierda = Ancho_usado - Ancho
                     End Select
 
-                    ' Encabezado: the top edge at the top of the sheet; Pie_pagina: just below the
-                    ' last used row.
+                    ' Encabezado: in a new first row as tall as the QR, above the sheet's content;
+                    ' Pie_pagina: just below the last used row.
                     Dim Arriba = 0
-                    If Indice_posicion_imagen_insercion >= Tipo_posicion_imagen.Pie_pagina_izquierdo Then
+                    If Indice_posicion_imagen_insercion <= Tipo_posicion_imagen.Encabezado_derecho Then
+                        Hoja.InsertRow(1, 1)
+                        Hoja.Row(1).Height = Config_imagen_alto_insercion
+                    Else
                         For Fila = 1 To Ultima_fila
                             Arriba += CInt(Hoja.Row(Fila).Height / 0.75)
                         Next
@@ -69,7 +79,7 @@ Public Class clsExcel_imagen
             Paquete.Save()
         End Using
 
-        Path_temporal_archivo_procesado_excel = Path_copia
+        Path_temporal_archivo_procesado_excel = Copia_en_formato_origen(Path_archivo_origen_excel_insercion, Path_copia)
         Return True
     End Function
 

@@ -41,6 +41,16 @@ Public MustInherit Class clsImagen_insercion
     End Function
 
     ''' <summary>
+    ''' The finished working copy in the source's format: a .doc or .xls source gets it back from
+    ''' LibreOffice beside the copy, so the copy can replace the source.
+    ''' </summary>
+    Protected Function Copia_en_formato_origen(Path_origen As String, Path_copia As String) As String
+        Dim Extension_origen = IO.Path.GetExtension(Path_origen).ToLower
+        If Extension_origen = IO.Path.GetExtension(Path_copia).ToLower Then Return Path_copia
+        Return Convertir_con_LibreOffice(Path_copia, Extension_origen.TrimStart("."c), IO.Path.GetDirectoryName(Path_copia))
+    End Function
+
+    ''' <summary>
     ''' The working copy stays after disposal: the caller converts it afterwards.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose

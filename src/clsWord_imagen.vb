@@ -57,7 +57,7 @@ Public Class clsWord_imagen
             Principal.Document.Save()
         End Using
 
-        Path_temporal_archivo_procesado_word = Path_copia
+        Path_temporal_archivo_procesado_word = Copia_en_formato_origen(Path_archivo_origen_word_insercion, Path_copia)
         Return True
     End Function
 

@@ -4,7 +4,7 @@
 Module mdlLibreOffice
 
     ''' <summary>
-    ''' Converts Path_origen to Formato ("pdf", "docx", "xlsx") and returns the path the result
+    ''' Converts Path_origen to Formato ("pdf", "docx", "xlsx", "doc", "xls") and returns the path the result
     ''' takes in Directorio_salida: the source's name with the new extension. It is there only if
     ''' the conversion worked.
     ''' </summary>

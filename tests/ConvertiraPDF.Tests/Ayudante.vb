@@ -267,6 +267,11 @@ Public Module Ayudante
     End Function
 
     ''' <summary>
+    ''' How a .doc or .xls starts: the signature of the compound file.
+    ''' </summary>
+    Public ReadOnly Formato_antiguo As Byte() = {&HD0, &HCF, &H11, &HE0}
+
+    ''' <summary>
     ''' The PDF is there and holds an image.
     ''' </summary>
     Public Sub Verificar_PDF_con_imagen(Path As String)

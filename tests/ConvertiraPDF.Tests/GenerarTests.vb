@@ -68,7 +68,9 @@ Public Class GenerarTests
     Public Sub Excel_guarda_el_QR_en_el_origen_y_deja_el_PDF_a_su_lado()
         Iniciar("usuario", "secreto")
         Poner("Configuracion", "Guardar QR dentro documento", "True")
-        Dim Libro = Libro_excel(Carpeta_temporal(), True)
+        Dim Carpeta = Carpeta_temporal()
+        Dim Libro = Convertir_con_LibreOffice(Libro_excel(Carpeta, True), "xls", Carpeta)
+        Dim Antes = IO.File.ReadAllBytes(Libro)
         Using Ventana = Abrir(Libro, "F-200")
             Generar(Ventana, Ventana.btnGenerar_PDF_excel)
 
@@ -81,7 +83,11 @@ Public Class GenerarTests
             Verificar_PDF_con_imagen(PDF)
             Assert.Equal(IO.File.ReadAllBytes(PDF), Recibido(Ventana))
         End Using
-        Using Origen As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(Libro))
+        ' Still an .xls, now with the QR.
+        Dim Guardado = IO.File.ReadAllBytes(Libro)
+        Assert.Equal(Formato_antiguo, Guardado.Take(4).ToArray())
+        Assert.NotEqual(Antes, Guardado)
+        Using Origen As New OfficeOpenXml.ExcelPackage(New IO.FileInfo(Convertir_con_LibreOffice(Libro, "xlsx", Carpeta_temporal())))
             Assert.Single(Origen.Workbook.Worksheets(1).Drawings)
         End Using
     End Sub

@@ -97,9 +97,10 @@ Public Class WordTests
         Dim Documento = Convertir_con_LibreOffice(Documento_word(Carpeta, True), "doc", Carpeta)
         Dim Antes = IO.File.ReadAllBytes(Documento)
         Dim Procesado = Procesar(Documento, Tipo_posicion_imagen.Bookmark_QR)
-        Assert.Equal(".docx", IO.Path.GetExtension(Procesado))
+        Assert.Equal(".doc", IO.Path.GetExtension(Procesado))
+        Assert.Equal(Formato_antiguo, IO.File.ReadAllBytes(Procesado).Take(4).ToArray())
         Assert.Equal(Antes, IO.File.ReadAllBytes(Documento))
-        Using Convertido = WordprocessingDocument.Open(Procesado, False)
+        Using Convertido = WordprocessingDocument.Open(IO.Path.ChangeExtension(Procesado, ".docx"), False)
             Assert.Single(Convertido.MainDocumentPart.Document.Body.Descendants(Of DW.Inline))
         End Using
     End Sub
