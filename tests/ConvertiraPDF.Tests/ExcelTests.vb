@@ -38,10 +38,7 @@ Public Class ExcelTests
     Public Sub Ver_muestra_Excel_desde_la_configuracion_hace_el_PDF_con_el_QR()
         Dim Path_PDF = Ver_muestra(Libro_excel(Carpeta_temporal(), True), Function(c) c.optPosicion_marcador_QR)
         Verificar_PDF_con_imagen(Path_PDF)
-        Using Paquete As New ExcelPackage(New IO.FileInfo(IO.Path.ChangeExtension(Path_PDF, ".xlsx")))
-            Dim Desde = Paquete.Workbook.Worksheets(1).Drawings.Single().From
-            Assert.Equal({2, 1}, {Desde.Row, Desde.Column})
-        End Using
+        Assert.Equal({2, 0, 1, 0}, Desde(Path_PDF))
     End Sub
 
     ''' <summary>
