@@ -645,9 +645,10 @@ Public Class frmInicio
 
         End If
 
-        ' Picking a new Word file now would clear the QR just bought. The button comes back only
-        ' through Limpiar.
+        ' Picking a new Word or Excel file now would clear the QR just bought. The buttons come
+        ' back only through Limpiar.
         btnSeleccionar_archivo_word.Enabled = False
+        btnSeleccionar_archivo_excel.Enabled = False
         Reloj_anexa_QR_documento.Enabled = True
 
     End Sub
@@ -678,9 +679,10 @@ Public Class frmInicio
             Dim bytes() As Byte = Convert.FromBase64String(Codigo_QR_descargado_base64)
             Using ms As New IO.MemoryStream(bytes)
 
-                picDescargado.Image = Image.FromStream(ms)
-                ' The PNG is saved while the stream backing the image is still open, which GDI+
-                ' needs for images loaded from a stream.
+                ' GDI+ needs the stream of an image loaded from it for as long as that image
+                ' lives, and this one closes at End Using: the picture box, which draws the QR
+                ' later, gets a copy that does not need it.
+                picDescargado.Image = New Bitmap(Image.FromStream(ms))
                 picDescargado.Image.Save(Path_archivo_codigo_QR, Imaging.ImageFormat.Png)
 
             End Using

@@ -141,6 +141,8 @@ Public Class GenerarTests
             Generar(Ventana, Ventana.btnGenerar_PDF_word)
             Assert.Equal({"Anexa imagen QR: El documento no tiene el marcador bookmarkQR"}, Mensajes)
             Dim Saldo = Ventana.txtStatus_saldo.Text
+            ' Picking another file would drop the QR just bought.
+            Assert.False(Ventana.btnSeleccionar_archivo_word.Enabled OrElse Ventana.btnSeleccionar_archivo_excel.Enabled)
 
             Documento_word(Carpeta, True)
             IO.Directory.Delete(Destino)
