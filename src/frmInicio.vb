@@ -285,12 +285,15 @@ Public Class frmInicio
         Directory_exe = Application.StartupPath
 
         ' In debug mode the path is cut right after the backslash before \bin. For example,
-        ' C:\proj\bin\Debug has \BIN at index 7, so Substring(0, 8) gives C:\proj\.
+        ' C:\proj\bin\Debug has \BIN at index 7, so Substring(0, 8) gives C:\proj\. A path
+        ' with no \bin is kept whole.
         If Flag_software_etapa_depuracion Then
 
             Dim Posicion_bin As Short = CShort(Directory_exe.ToUpper.IndexOf(IO.Path.DirectorySeparatorChar & "BIN"))
-            If Posicion_bin <> 0 Then
+            If Posicion_bin <> -1 Then
                 Directory_exe = Directory_exe.Substring(0, Posicion_bin + 1)
+            Else
+                Directory_exe += IO.Path.DirectorySeparatorChar
             End If
 
         ElseIf Directory_exe.Substring(Directory_exe.Length - 1, 1) <> IO.Path.DirectorySeparatorChar Then

@@ -17,17 +17,21 @@ Public Module Ayudante
     Private ReadOnly Atendidos As New HashSet(Of Form)
     Private ReadOnly Sin_respuesta As New Dictionary(Of Form, Date)
     Private WithEvents Reloj As Timer
+    ''' <summary>
+    ''' The test host's folder has no \bin, so the program keeps its Codigo folder beside it.
+    ''' </summary>
+    Public ReadOnly Carpeta_codigo As String = IO.Path.Combine(Application.StartupPath, "Codigo")
 
     ''' <summary>
     ''' Empty settings but the account given and the debug stage (the client then reads App.config
-    ''' and the Codigo folder is ./Codigo); no messages and no answers queued.
+    ''' and the Codigo folder is Carpeta_codigo); no messages and no answers queued.
     ''' </summary>
     Public Sub Iniciar(Optional Usuario As String = "", Optional Password As String = "")
         Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\" & Convertir_a_PDF.Nombre_aplicacion_global, False)
         Poner("Configuracion", "Flag etapa depuracion", "True")
         Poner("Configuracion", "Usuario", Usuario)
         Poner("Configuracion", "Password", Password)
-        IO.Directory.CreateDirectory("Codigo")
+        IO.Directory.CreateDirectory(Carpeta_codigo)
         Mensajes.Clear()
         Respuestas.Clear()
         Falla = Nothing

@@ -6,9 +6,9 @@ Public Class frmInicioTests
         Iniciar()
         Dim Origen = Carpeta_temporal()
         Poner("Directorio", "Origen Word", Origen)
-        IO.File.WriteAllBytes(IO.Path.Combine("Codigo", "anterior.png"), {0})
+        IO.File.WriteAllBytes(IO.Path.Combine(Carpeta_codigo, "anterior.png"), {0})
         Using Ventana = Abrir_inicio()
-            Assert.Empty(IO.Directory.GetFiles("Codigo", "*.png"))
+            Assert.Empty(IO.Directory.GetFiles(Carpeta_codigo, "*.png"))
             Dim Carpeta_inicial = ""
             Responder(Sub(f)
                           Carpeta_inicial = Ventana.Dialogo_open.InitialDirectory
