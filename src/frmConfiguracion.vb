@@ -119,7 +119,7 @@ Public Class frmConfiguracion
                     '------------------------------------------------------------------------------------------
                     Dim Path_archivo_procesado_word = Word_imagen.Path_temporal_archivo_procesado_word
                     ' Example: "C:\tmp\muestra.docx" becomes "C:\tmp\muestra.pdf".
-                    Dim Path_archivo_procesado_pdf = Path_archivo_procesado_word.Replace(System.IO.Path.GetExtension(Path_archivo_procesado_word), ".pdf")
+                    Dim Path_archivo_procesado_pdf = System.IO.Path.ChangeExtension(Path_archivo_procesado_word, ".pdf")
 
                     If chkVisualizar_como_PDF.Checked Then
                         Using Word_word As New clsWord_pdf()
@@ -180,7 +180,7 @@ Public Class frmConfiguracion
                     'Si se creó satisfactoriamente, se realiza la conversión del archivo a PDF:
                     '------------------------------------------------------------------------------------------
                     Dim Path_archivo_procesado_excel = Excel_imagen.Path_temporal_archivo_procesado_excel
-                    Dim Path_archivo_procesado_pdf = Path_archivo_procesado_excel.Replace(System.IO.Path.GetExtension(Path_archivo_procesado_excel), ".pdf")
+                    Dim Path_archivo_procesado_pdf = System.IO.Path.ChangeExtension(Path_archivo_procesado_excel, ".pdf")
 
                     If chkVisualizar_como_PDF.Checked Then
                         Using Excel_pdf As New clsExcel_pdf()
