@@ -568,7 +568,7 @@ Public Class frmInicio
 
         Reloj_descarga_QR.Enabled = False
 
-        Dim Flag_error_procesar_solicitud As Boolean = False
+        Dim Flag_solicitud_correcta As Boolean = False
         Dim Flag_error_respuesta_procesada As Boolean = False
         Dim XML_solicitud As String = Crea_XML_solicitud(True)
         Dim XML_respuesta As String = ""
@@ -582,7 +582,7 @@ Public Class frmInicio
                 Using wcf As New wcfSubida.IwcfSubidaClient
                     ' The parameterless client takes its binding and endpoint from the application
                     ' configuration file.
-                    Flag_error_procesar_solicitud = wcf.Descarga_QR_certificacion(Config_usuario, Config_password, XML_solicitud, XML_respuesta)
+                    Flag_solicitud_correcta = wcf.Descarga_QR_certificacion(Config_usuario, Config_password, XML_solicitud, XML_respuesta)
                 End Using
 
             Else    'Else de etapa de depuracion
@@ -611,7 +611,7 @@ Public Class frmInicio
                 'Crear instancia de la conexión con el Servidor
                 Using objWCFSubidaClient As New wcfSubida.IwcfSubidaClient(nuevaConexionWCF, URL_WCF_Server)
 
-                    Flag_error_procesar_solicitud = objWCFSubidaClient.Descarga_QR_certificacion(Config_usuario, Config_password, XML_solicitud, XML_respuesta)
+                    Flag_solicitud_correcta = objWCFSubidaClient.Descarga_QR_certificacion(Config_usuario, Config_password, XML_solicitud, XML_respuesta)
 
                 End Using
 
@@ -631,7 +631,7 @@ Public Class frmInicio
 
             Call Extraer_mensaje_respuesta_XML(XML_respuesta)
 
-            If Flag_error_procesar_solicitud Then
+            If Flag_solicitud_correcta Then
                 Flag_error_respuesta_procesada = Not Flag_procesado_respuesta_extraccion_XML
             Else
                 MsgBox(Mensaje_error_respuesta_extraccion_XML, MsgBoxStyle.Exclamation, "Descarga QR certificado")
@@ -673,7 +673,7 @@ Public Class frmInicio
             Path_archivo_destino_PDF = IO.Path.Combine(IO.Path.GetDirectoryName(Path_archivo_origen), Solo_nombre_archivo + ".pdf")
         End If
 
-        Dim Flag_error_inserta_imagen As Boolean = False
+        Dim Flag_imagen_insertada As Boolean = False
 
         Try
 
@@ -700,9 +700,7 @@ Public Class frmInicio
                     frmWord.Path_archivo_origen_word_insercion = Path_archivo_origen
                     If frmWord.Anexa_imagen_archivo_word() Then
 
-                        ' Despite its name, this flag is True when insertion succeeded, and that
-                        ' lets the chain continue.
-                        Flag_error_inserta_imagen = True
+                        Flag_imagen_insertada = True
                         ' The copy with the QR inserted is what gets converted to PDF. The
                         ' original file is only overwritten when the setting below asks for it.
                         Path_archivo_imagen_QR_insertada = frmWord.Path_temporal_archivo_procesado_word
@@ -727,7 +725,7 @@ Public Class frmInicio
                     frmExcel.Path_archivo_origen_excel_insercion = Path_archivo_origen
                     If frmExcel.Anexa_imagen_archivo_excel() Then
 
-                        Flag_error_inserta_imagen = True
+                        Flag_imagen_insertada = True
                         Path_archivo_imagen_QR_insertada = frmExcel.Path_temporal_archivo_procesado_excel
 
                         If Flag_guardar_QR_dentro_documento Then
@@ -747,7 +745,7 @@ Public Class frmInicio
         End Try
 
 
-        If Flag_error_inserta_imagen Then
+        If Flag_imagen_insertada Then
 
             picDescargado.Visible = True
             ' Cleared only on success, so a retry after failure inserts the QR again.
