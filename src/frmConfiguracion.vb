@@ -122,10 +122,10 @@ Public Class frmConfiguracion
                     Dim Path_archivo_procesado_pdf = System.IO.Path.ChangeExtension(Path_archivo_procesado_word, ".pdf")
 
                     If chkVisualizar_como_PDF.Checked Then
-                        Using Word_word As New clsWord_pdf()
+                        Using Word_pdf As New clsWord_pdf()
                             ' If the conversion returns False, nothing is shown and the cursor is
                             ' reset below.
-                            If Word_word.ConvertirWordAPdf(Path_archivo_procesado_word, Path_archivo_procesado_pdf) Then
+                            If Word_pdf.ConvertirWordAPdf(Path_archivo_procesado_word, Path_archivo_procesado_pdf) Then
                                 Archivo_PDF_destino_validacion = Path_archivo_procesado_pdf
                                 Reloj_abrir_pdf.Enabled = True
                                 ' Exit Sub skips the cursor reset at the end of this method, so

@@ -692,18 +692,18 @@ Public Class frmInicio
 
             If Flag_anexa_QR_documento_word Then
 
-                Using frmWord As New clsWord_imagen
+                Using Word_imagen As New clsWord_imagen
 
-                    Call frmWord.Carga_configuracion()
+                    Call Word_imagen.Carga_configuracion()
 
-                    frmWord.Path_archivo_QR_insercion = Path_archivo_codigo_QR
-                    frmWord.Path_archivo_origen_word_insercion = Path_archivo_origen
-                    If frmWord.Anexa_imagen_archivo_word() Then
+                    Word_imagen.Path_archivo_QR_insercion = Path_archivo_codigo_QR
+                    Word_imagen.Path_archivo_origen_word_insercion = Path_archivo_origen
+                    If Word_imagen.Anexa_imagen_archivo_word() Then
 
                         Flag_imagen_insertada = True
                         ' The copy with the QR inserted is what gets converted to PDF. The
                         ' original file is only overwritten when the setting below asks for it.
-                        Path_archivo_imagen_QR_insertada = frmWord.Path_temporal_archivo_procesado_word
+                        Path_archivo_imagen_QR_insertada = Word_imagen.Path_temporal_archivo_procesado_word
 
                         If Flag_guardar_QR_dentro_documento Then
                             ' This overwrite is not rolled back if conversion or upload later
@@ -717,16 +717,16 @@ Public Class frmInicio
 
             Else
 
-                Using frmExcel As New clsExcel_imagen
+                Using Excel_imagen As New clsExcel_imagen
 
-                    Call frmExcel.Carga_configuracion()
+                    Call Excel_imagen.Carga_configuracion()
 
-                    frmExcel.Path_archivo_QR_insercion = Path_archivo_codigo_QR
-                    frmExcel.Path_archivo_origen_excel_insercion = Path_archivo_origen
-                    If frmExcel.Anexa_imagen_archivo_excel() Then
+                    Excel_imagen.Path_archivo_QR_insercion = Path_archivo_codigo_QR
+                    Excel_imagen.Path_archivo_origen_excel_insercion = Path_archivo_origen
+                    If Excel_imagen.Anexa_imagen_archivo_excel() Then
 
                         Flag_imagen_insertada = True
-                        Path_archivo_imagen_QR_insertada = frmExcel.Path_temporal_archivo_procesado_excel
+                        Path_archivo_imagen_QR_insertada = Excel_imagen.Path_temporal_archivo_procesado_excel
 
                         If Flag_guardar_QR_dentro_documento Then
                             IO.File.Copy(Path_archivo_imagen_QR_insertada, Path_archivo_origen, True)
@@ -772,19 +772,19 @@ Public Class frmInicio
 
             If Flag_anexa_QR_documento_word Then
 
-                Using frm As New clsWord_pdf
+                Using Word_pdf As New clsWord_pdf
 
                     ' Converts the processed copy, not the original source file.
-                    Flag_proceso_termino_satisfactoriamente = frm.ConvertirWordAPdf(Path_archivo_imagen_QR_insertada, Path_archivo_destino_PDF)
+                    Flag_proceso_termino_satisfactoriamente = Word_pdf.ConvertirWordAPdf(Path_archivo_imagen_QR_insertada, Path_archivo_destino_PDF)
 
                 End Using
 
             Else
 
 
-                Using frm As New clsExcel_pdf
+                Using Excel_pdf As New clsExcel_pdf
 
-                    Flag_proceso_termino_satisfactoriamente = frm.ConvertirExcelAPdf(Path_archivo_imagen_QR_insertada, Path_archivo_destino_PDF)
+                    Flag_proceso_termino_satisfactoriamente = Excel_pdf.ConvertirExcelAPdf(Path_archivo_imagen_QR_insertada, Path_archivo_destino_PDF)
 
                 End Using
 
