@@ -23,8 +23,9 @@ Public Class clsExcel_imagen
             If Formato IsNot Nothing AndAlso Formato.HasAttribute("defaultRowHeight") Then
                 Hoja.DefaultRowHeight = Double.Parse(Formato.GetAttribute("defaultRowHeight"), Globalization.CultureInfo.InvariantCulture)
             End If
-            ' Added from the file, so it stays a PNG.
-            Dim Imagen = Hoja.Drawings.AddPicture("QR", New IO.FileInfo(Path_archivo_QR_insercion))
+            ' Added from the file, so it stays a PNG; a name of its own, as the sheet may already
+            ' hold a QR from an earlier run.
+            Dim Imagen = Hoja.Drawings.AddPicture("QR " & Guid.NewGuid().ToString("N"), New IO.FileInfo(Path_archivo_QR_insercion))
             Dim Ancho = Pixeles(Config_imagen_ancho_insercion), Alto = Pixeles(Config_imagen_alto_insercion)
 
             Select Case Indice_posicion_imagen_insercion

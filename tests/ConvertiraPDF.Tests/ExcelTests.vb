@@ -51,6 +51,11 @@ Public Class ExcelTests
         ' 200 pt = 267 px from the left: column E (64 * 4 = 256) plus 11; 300 pt = 400 px: row 21.
         Assert.Equal({20, 0, 4, 11}, Desde(Procesar(Origen, Tipo_posicion_imagen.Posicion_libre)))
         Assert.Equal({2, 0, 1, 0}, Desde(Procesar(Origen, Tipo_posicion_imagen.Bookmark_QR)))
+        ' A book that already holds a QR, as its source does once Guardar QR dentro documento has
+        ' saved it there, takes another.
+        Using Paquete As New ExcelPackage(New IO.FileInfo(Procesar(Procesar(Origen, Tipo_posicion_imagen.Bookmark_QR), Tipo_posicion_imagen.Pie_pagina_izquierdo)))
+            Assert.Equal(2, Paquete.Workbook.Worksheets(1).Drawings.Count)
+        End Using
         ' Across the 192 px of A:C: left 0, centred (192 - 67) / 2 = 62, right 192 - 67 = 125.
         Assert.Equal({0, 0, 0, 0}, Desde(Procesar(Origen, Tipo_posicion_imagen.Encabezado_izquierdo)))
         Assert.Equal({0, 0, 0, 62}, Desde(Procesar(Origen, Tipo_posicion_imagen.Encabezado_centrado)))
