@@ -35,6 +35,14 @@ Public Class clsWord_imagen
         Using Documento = WordprocessingDocument.Open(Path_copia, True)
             Dim Principal = Documento.MainDocumentPart
             Dim Cuerpo = Principal.Document.Body
+            ' Picture ids are unique in a document: the new ones follow any it already holds, such as
+            ' a QR from an earlier run.
+            Dim Raices As New List(Of OpenXmlElement) From {Principal.Document}
+            Raices.AddRange(Principal.HeaderParts.Select(Function(p) p.Header))
+            Raices.AddRange(Principal.FooterParts.Select(Function(p) p.Footer))
+            For Each Propiedades In Raices.SelectMany(Function(r) r.Descendants(Of DW.DocProperties)())
+                Id_grafico = System.Math.Max(Id_grafico, Propiedades.Id.Value)
+            Next
 
             Select Case Indice_posicion_imagen_insercion
                 Case Tipo_posicion_imagen.Bookmark_QR

@@ -40,6 +40,13 @@ Public Class WordTests
             Dim Extension = Marcador.NextSibling(Of W.Run)().Descendants(Of DW.Inline).Single().Extent
             Assert.Equal({50L * 12700, 60L * 12700}, {Extension.Cx.Value, Extension.Cy.Value})
         End Using
+        ' A document that already holds a QR, as its source does once Guardar QR dentro documento has
+        ' saved it there, takes another with an id of its own.
+        Using Documento = WordprocessingDocument.Open(Procesar(Procesado, Tipo_posicion_imagen.Bookmark_QR), False)
+            Dim Ids = Documento.MainDocumentPart.Document.Descendants(Of DW.DocProperties).Select(Function(d) d.Id.Value).ToList()
+            Assert.Equal(2, Ids.Count)
+            Assert.Equal(2, Ids.Distinct().Count())
+        End Using
 
         Dim Sin_marcador = Documento_word(Carpeta_temporal(), False)
         Dim Falla = Assert.ThrowsAny(Of Exception)(Sub() Procesar(Sin_marcador, Tipo_posicion_imagen.Bookmark_QR))
